@@ -40,7 +40,6 @@ Public Class JsonUIEditor
         For i As Integer = 0 To MyObj.JsonIntegrated.Items.Count - 1
             ' Items with an empty name are not shown.
             If MyObj.JsonIntegrated.Items(i).Name <> "" Then
-                Dim t As String = MyObj.JsonIntegrated.Items(i).Name
                 Dim MyRowExpand As New DataGridViewRowExpand
                 With MyRowExpand
                     .Sign = MyObj.JsonIntegrated.Items(i).Name
